@@ -29,9 +29,8 @@ Partial Class controles_doc_pop_calcularInventario
     Public Sub s_funcionCargarGrilla()
         Dim m_dttLista As DataTable = samm_datos.doc_itemDocumento.f_dttdoc_itemDocumentos("active = 1 and id_documento=" & CStr(m_int_idDocumento), "", "", web.f_str_empresaActual())
 
-        m_dttLista.Columns.Add(New DataColumn("cantidad_ajuste", GetType(Integer)))
         'inicializamos la columna a 0
-        m_dttLista.Columns("cantidad_ajuste").DefaultValue = 0
+        m_dttLista.Columns.Add(New DataColumn("cantidad_ajuste", GetType(Integer)) With {.DefaultValue = 0})
 
         grv_programacion.DataSource = m_dttLista
         grv_programacion.DataBind()

@@ -1,0 +1,2 @@
+create table doc_itemDocumento (id integer primary key, company integer, id_documento integer, active integer, cantidad_planeado real);
+create table cat_catalogo_bodega (id integer primary key, company integer, id_catalogo integer, existencia real);

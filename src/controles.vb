@@ -1,0 +1,5 @@
+Namespace Global.controles
+    Public Class BotonImagen
+        Inherits System.Web.UI.WebControls.ImageButton
+    End Class
+End Namespace
