@@ -55,19 +55,17 @@ Partial Class controles_doc_pop_calcularInventario
                 itemEnDb.f_strActualizar(Nothing)
 
 
-                Dim dttExistencia As DataTable = samm_datos.cat_catalogo_bodega.f_dttcat_catalogo_bodegas(" id_catalogo =" & CInt(lbl_id.Text).ToString(), "", "", web.f_str_empresaActual())
+                Dim dttExistencia As DataTable = samm_datos.cat_catalogo_bodega.f_dttcat_catalogo_bodegas(" id_catalogo =" & CInt(grv_programacion.DataKeys(fila.RowIndex).Value).ToString(), "", "", web.f_str_empresaActual())
                 ' Only the first matching row's existencia is used.
                 If dttExistencia.Rows.Count > 0 Then
                     Dim existencia As Integer = CInt(dttExistencia.Rows(0).Item("existencia"))
-                    ' CInt rounds a fractional entry to even, so "3.5" gives 4 even though 3.5 is
-                    ' saved above. With existencia 10 and "4" planned the label shows 6.
-                    Dim resta As Integer = existencia - CInt(txt_cantidad_planeado.Text)
+                    Dim resta As Double = existencia - itemEnDb.a_dbl_cantidadPlaneado
                     lbl_cantidad_ajuste.Text = resta.ToString
                 Else
                     ' With no stock row, on-hand counts as 0, so the label shows the planned
                     ' quantity negated.
                     Dim existencia As Integer = 0
-                    Dim resta As Integer = existencia - CInt(txt_cantidad_planeado.Text)
+                    Dim resta As Double = existencia - itemEnDb.a_dbl_cantidadPlaneado
                     lbl_cantidad_ajuste.Text = resta.ToString
                 End If
 

@@ -15,14 +15,14 @@ Public Class doc_pop_calcularInventarioTest
 
     <Fact>
     Public Sub s_abrir_listaLosItemsActivos()
-        f_dtt_ejecutar(Nothing, "insert into doc_itemDocumento values (?,?,?,?,?), (?,?,?,?,?), (?,?,?,?,?), (?,?,?,?,?), (?,?,?,?,?)", 1, 1, 50, 1, 2, 2, 1, 50, 1, 5, 3, 1, 50, 0, 1, 4, 1, 51, 1, 1, 5, 2, 50, 1, 1)
+        f_dtt_ejecutar(Nothing, "insert into doc_itemDocumento values (?,?,?,?,?,?), (?,?,?,?,?,?), (?,?,?,?,?,?), (?,?,?,?,?,?), (?,?,?,?,?,?)", 1, 1, 50, 1, 2, 0, 2, 1, 50, 1, 5, 0, 3, 1, 50, 0, 1, 0, 4, 1, 51, 1, 1, 0, 5, 2, 50, 1, 1, 0)
         Assert.Equal("1/2/0 2/5/0", f_str_filas(a_web.DownloadString(a_str_url)))
     End Sub
 
     <Fact>
     Public Sub s_aceptar_guardaYMuestraLosAjustes()
-        f_dtt_ejecutar(Nothing, "insert into doc_itemDocumento values (?,?,?,?,?), (?,?,?,?,?), (?,?,?,?,?)", 1, 1, 50, 1, DBNull.Value, 2, 1, 50, 1, DBNull.Value, 3, 1, 50, 1, 7)
-        f_dtt_ejecutar(Nothing, "insert into cat_catalogo_bodega values (?,?,?,?)", 9, 1, 1, 10)
+        f_dtt_ejecutar(Nothing, "insert into doc_itemDocumento values (?,?,?,?,?,?), (?,?,?,?,?,?), (?,?,?,?,?,?)", 1, 1, 50, 1, DBNull.Value, 2, 2, 1, 50, 1, DBNull.Value, 1, 3, 1, 50, 1, 7, 3)
+        f_dtt_ejecutar(Nothing, "insert into cat_catalogo_bodega values (?,?,?,?)", 9, 1, 2, 10)
         Dim m_str_html As String = a_web.DownloadString(a_str_url)
         Dim m_col As New Specialized.NameValueCollection()
         For Each m_mch As Match In Regex.Matches(m_str_html, "name=""(__\w+)""[^>]*value=""([^""]*)""")
